@@ -77,6 +77,13 @@ Public Class EditTools
         End Set
     End Property
 
+    Public Sub New()
+        ' This call is required by the designer.
+        InitializeComponent()
+        ' The mouse handlers read gBitmap before any image is added, so start as Clear leaves it.
+        Clear()
+    End Sub
+
     Public Sub AddImage(ByVal Source As BwI) ' method that adds and shows an image to our paint table
         gBitmap = Source
         isEdited = False
