@@ -279,6 +279,49 @@ Public Class EditTools
         Me.Refresh()
     End Sub
 
+    Private Sub BwEditTable_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        If gBitmap.BitMap IsNot Nothing Then
+            Dim shown As Bitmap = gBitmap.BitMap
+            If gRgbView Then shown = gBitmap.RgbBitMap 'the image as the display will show it
+            e.Graphics.DrawImage(shown, gBorderMargin, gBorderMargin, shown.Width, shown.Height)
+            If gRgbView Then shown.Dispose()
+
+            If gMask Then 'the pixels that the export leaves transparent, in one solid colour
+                Dim _maskBrush As Brush = EditBrash()
+                For y As Integer = 0 To gBitmap.BitMap.Height - 1
+                    For x As Integer = 0 To gBitmap.BitMap.Width - 1
+                        If gBitmap.BitMap.GetPixel(x, y).ToArgb = 0 Then e.Graphics.FillRectangle(_maskBrush, x + gBorderMargin, y + gBorderMargin, 1, 1)
+                    Next
+                Next
+                _maskBrush.Dispose()
+            End If
+        End If
+
+        If gBorder Then
+            Dim _borderPen As Pen = BorderPen()
+            e.Graphics.DrawRectangle(_borderPen, gBorderBounds)
+            _borderPen.Dispose()
+        End If
+
+        If mCurrentMode Then 'crop or resize outline
+            Dim _maskPen As Pen = MaskPen()
+            e.Graphics.DrawRectangle(_maskPen, gMaskBounds)
+            _maskPen.Dispose()
+        End If
+    End Sub
+
+    Private Sub btResize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btResize.Click
+        mCurrentMode = DisplayMode.Resize
+        gResizeConstant = gBitmap.BitMap.Width / gBitmap.BitMap.Height
+        gMaskBounds = New Rectangle(gBorderMargin, gBorderMargin, gBitmap.BitMap.Width, gBitmap.BitMap.Height)
+        Me.Refresh()
+    End Sub
+    Private Sub btCrop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCrop.Click
+        mCurrentMode = DisplayMode.Crop
+        gMaskBounds = New Rectangle(gBorderMargin, gBorderMargin, gBitmap.BitMap.Width, gBitmap.BitMap.Height)
+        Me.Refresh()
+    End Sub
+
     Private Sub btAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAccept.Click
         ContextMenuStrip2.Close()
 
