@@ -9,9 +9,9 @@ Imports System.Text.RegularExpressions
 Public Class BwImage
 
     ''' <summary>
-    ''' Paths are split only on backslashes, so forward slashes stay in the file name.
+    ''' Paths are split on backslashes and on forward slashes.
     ''' </summary>
-    Dim delimiters As Char() = {"\"c}
+    Dim delimiters As Char() = {"\"c, "/"c}
     Dim mBwi As BwI
     Public Event Selected(sender As Object)
     Public Event Removed(sender As Object)
@@ -106,7 +106,7 @@ Public Class BwImage
     End Function
 
     ''' <summary>
-    ''' Returns the text after the last backslash, or "" for an empty path.
+    ''' Returns the text after the last backslash or slash, or "" for an empty path.
     ''' </summary>
     Private Function SplitNameFromPath(ByVal FullPath As String) As String
         Dim StringSplit As String() = Nothing

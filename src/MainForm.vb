@@ -4,7 +4,7 @@ Imports System.Text
 Public Class MainForm
     Private cBwImage As BwImage                          'Contains the last bw image object selected
     Private mTitle As String = "TFT Image Tools"
-    Private delimiters As Char() = {"\"c}
+    Private delimiters As Char() = {"\"c, "/"c}
 
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim ret As MsgBoxResult
@@ -377,8 +377,8 @@ Public Class MainForm
         Dim Name As String = ""
 
         If FullPath IsNot "" Then
-            ' The path is split only on backslashes, so "C:\a\resources.mbas" gives
-            ' "resources.mbas". A path without a backslash is returned whole.
+            ' The path is split on backslashes and slashes, so "C:\a\resources.mbas" and
+            ' "/a/resources.mbas" give "resources.mbas". A path without either is returned whole.
             temp = FullPath.Split(delimiters)
             Name = temp(temp.Length - 1)
         End If
