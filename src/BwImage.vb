@@ -37,6 +37,7 @@ Public Class BwImage
     Public Sub New(ByVal NewBwI As BwI)
         InitializeComponent()
         mBwi = NewBwI
+        Me.Name = mBwi.Name 'as the other constructor names it, so Remove matches it by name
         Me.BackgroundImage = GetThumbnailBitmap(mBwi.BitMap, Me.Width, Me.Height)
     End Sub
 
