@@ -672,6 +672,7 @@ Public Class Compiler
                     ' give A, A, 02, B.
                     If Pixel2 = Pixel1 Then
                         GorupSize = 0
+                        Pixel2p = Pixel1 'a pair at the very end has no further pixel to read
                         ' X wraps to the next row at WidthMax, so pixels are read row by row and
                         ' runs can cross row boundaries.
                         Do While NextPixels < PicturePixels
