@@ -5,6 +5,16 @@ Public Class EditorTests
         Return canvas
     End Function
 
+    ''' <summary>
+    ''' A drag with the left button between two image points, through the editor's mouse handlers.
+    ''' </summary>
+    Private Shared Sub Drag(editor As EditTools, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Dim m As Integer = editor.GraphicMargin
+        Mouse(editor, "OnMouseDown", MouseButtons.Left, m + x1, m + y1)
+        Mouse(editor, "OnMouseMove", MouseButtons.Left, m + x2, m + y2)
+        Mouse(editor, "OnMouseUp", MouseButtons.Left, m + x2, m + y2)
+    End Sub
+
     <Fact>
     Public Sub EditorDrawsTheImageAtTheMarginAndTheRgbView()
         Dim form = Started()
@@ -29,12 +39,9 @@ Public Class EditorTests
     Public Sub ResizeKeepsTheRatio()
         Dim form = Started()
         Dim editor = form.EditTable
-        Dim m As Integer = editor.GraphicMargin
         editor.AddImage(New BwI(Pattern(40, 30), "resized"))
         editor.btResize.PerformClick()
-        Mouse(editor, "OnMouseDown", MouseButtons.Left, m + 30, m + 5)
-        Mouse(editor, "OnMouseMove", MouseButtons.Left, m + 20, m + 5)
-        Mouse(editor, "OnMouseUp", MouseButtons.Left, m + 20, m + 5)
+        Drag(editor, 30, 5, 20, 5)
         editor.btAccept.PerformClick()
         Assert.Equal(New Size(20, 15), editor.GetBwi.BitMap.Size)
         Assert.True(editor.IsChanged)
@@ -44,22 +51,17 @@ Public Class EditorTests
     Public Sub CropCutsTheDraggedRectangleAndDiscardKeepsTheImage()
         Dim form = Started()
         Dim editor = form.EditTable
-        Dim m As Integer = editor.GraphicMargin
         Dim source = Pattern(40, 30)
         editor.AddImage(New BwI(source, "cropped"))
         Dim image = editor.GetBwi.BitMap
 
         editor.btCrop.PerformClick()
-        Mouse(editor, "OnMouseDown", MouseButtons.Left, m + 5, m + 4)
-        Mouse(editor, "OnMouseMove", MouseButtons.Left, m + 15, m + 12)
-        Mouse(editor, "OnMouseUp", MouseButtons.Left, m + 15, m + 12)
+        Drag(editor, 5, 4, 15, 12)
         editor.btDiscard.PerformClick()
         Assert.Same(image, editor.GetBwi.BitMap)
 
         editor.btCrop.PerformClick()
-        Mouse(editor, "OnMouseDown", MouseButtons.Left, m + 15, m + 12)
-        Mouse(editor, "OnMouseMove", MouseButtons.Left, m + 5, m + 4)
-        Mouse(editor, "OnMouseUp", MouseButtons.Left, m + 5, m + 4)
+        Drag(editor, 15, 12, 5, 4)
         editor.btAccept.PerformClick()
         Dim cut = editor.GetBwi.BitMap
         Assert.Equal(New Size(10, 8), cut.Size)

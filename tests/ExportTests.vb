@@ -22,28 +22,28 @@ Public Class ExportTests
         Return comment & "Generated with TFT Image Tools v1.03" & vbCrLf & NL & comment & "Width 3px; Height 2px" & vbCrLf
     End Function
 
+    ''' <summary>
+    ''' Each export of the gallery declares the array as given and lists the values, in the order and
+    ''' the lines given.
+    ''' </summary>
+    Private Shared Sub AssertExports(values As String, length As UInteger, c As String, basic As String, pascal As String)
+        Dim compiled = Export(Code.MikroC)
+        Assert.Equal(Generated("//") & c & " = {" & vbCrLf & values & vbCrLf & "};" & vbCrLf, compiled.cReportResourceFile.ToString)
+        Assert.Equal(Generated("//") & c & ";" & vbCrLf, compiled.cReportHeaderFile.ToString)
+        Assert.Equal(length, compiled.cTotalBytesLength)
+        Assert.Equal(Generated("'") & basic & " = (" & vbCrLf & values & vbCrLf & ") code" & vbCrLf & "implements" & vbCrLf & NL & vbCrLf & "end." & NL,
+                     Export(Code.MikroBasic).cReportResourceFile.ToString)
+        Assert.Equal(Generated("//") & pascal & " = (" & vbCrLf & values & vbCrLf & "); code;" & vbCrLf & "implementation" & vbCrLf & NL & vbCrLf & "end.",
+                     Export(Code.MikroPaskal).cReportResourceFile.ToString)
+    End Sub
+
     <Fact>
     Public Sub ExportsWriteTheImageAsBwiBytesAndAsBmpWords()
         Dim form = Started()
-        Dim thumbs = Gallery(form, Logo())
-        Dim c = Export(Code.MikroC)
-        Assert.Equal(Generated("//") & "const code char logo_bwi[22] = {" & vbCrLf & BwiLines & vbCrLf & "};" & vbCrLf, c.cReportResourceFile.ToString)
-        Assert.Equal(Generated("//") & "const code char logo_bwi[22];" & vbCrLf, c.cReportHeaderFile.ToString)
-        Assert.Equal(22UI, c.cTotalBytesLength)
-        Assert.Equal(Generated("'") & "const logo_bwi as byte[22] = (" & vbCrLf & BwiLines & vbCrLf & ") code" & vbCrLf & "implements" & vbCrLf & NL & vbCrLf & "end." & NL,
-                     Export(Code.MikroBasic).cReportResourceFile.ToString)
-        Assert.Equal(Generated("//") & "const logo_bwi : array[22] of byte = (" & vbCrLf & BwiLines & vbCrLf & "); code;" & vbCrLf & "implementation" & vbCrLf & NL & vbCrLf & "end.",
-                     Export(Code.MikroPaskal).cReportResourceFile.ToString)
-
-        CType(thumbs(0), BwImage).Bwi.Output = BwI.Extension.bmp
-        c = Export(Code.MikroC)
-        Assert.Equal(Generated("//") & "const code unsigned int logo_bmp[8] = {" & vbCrLf & BmpLine & vbCrLf & "};" & vbCrLf, c.cReportResourceFile.ToString)
-        Assert.Equal(Generated("//") & "const code unsigned int logo_bmp[8];" & vbCrLf, c.cReportHeaderFile.ToString)
-        Assert.Equal(16UI, c.cTotalBytesLength)
-        Assert.Equal(Generated("'") & "const logo_bmp as word[8] = (" & vbCrLf & BmpLine & vbCrLf & ") code" & vbCrLf & "implements" & vbCrLf & NL & vbCrLf & "end." & NL,
-                     Export(Code.MikroBasic).cReportResourceFile.ToString)
-        Assert.Equal(Generated("//") & "const logo_bmp : array[8] of word = (" & vbCrLf & BmpLine & vbCrLf & "); code;" & vbCrLf & "implementation" & vbCrLf & NL & vbCrLf & "end.",
-                     Export(Code.MikroPaskal).cReportResourceFile.ToString)
+        Dim thumb As BwImage = Gallery(form, Logo())(0)
+        AssertExports(BwiLines, 22, "const code char logo_bwi[22]", "const logo_bwi as byte[22]", "const logo_bwi : array[22] of byte")
+        thumb.Bwi.Output = BwI.Extension.bmp
+        AssertExports(BmpLine, 16, "const code unsigned int logo_bmp[8]", "const logo_bmp as word[8]", "const logo_bmp : array[8] of word")
         form.Project.Clear()
     End Sub
 
