@@ -1,6 +1,5 @@
 Imports System.Reflection
 Imports System.Text.RegularExpressions
-Imports Microsoft.VisualBasic.ApplicationServices
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
