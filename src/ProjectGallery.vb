@@ -88,7 +88,12 @@ Public Class ProjectGallery
     End Sub
 
     Public Sub Clear()
+        Dim thumbnails(FlowLayoutPanel1.Controls.Count - 1) As Control
+        FlowLayoutPanel1.Controls.CopyTo(thumbnails, 0)
         If FlowLayoutPanel1.Controls.Count > 0 Then FlowLayoutPanel1.Controls.Clear()
+        For Each thumbnail As Control In thumbnails
+            thumbnail.Dispose()
+        Next
         pFullPath = "Untitled"
         pStatus = ProjectStatus._BLANK_PROJECT
     End Sub
@@ -149,14 +154,15 @@ Public Class ProjectGallery
     Public Function LoadFromFile(ByVal Path As String) As Boolean
 
         Dim result As Boolean = False
-        Clear()
 
         Dim data As New ArrayList
 
         Dim fs As New FileStream(Path, FileMode.Open)
         Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        formatter.Binder = New ProjectBinder
         Try
             data = formatter.Deserialize(fs)
+            Clear() 'only once the file is read, so a file that can't be read leaves the gallery as it was
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -186,4 +192,18 @@ Public Class ProjectGallery
         End If
         Return result
     End Function
+
+    ''' <summary>
+    ''' A project file holds an ArrayList of BwI.Data, so the formatter builds only these types from it.
+    ''' </summary>
+    Private Class ProjectBinder
+        Inherits Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each allowed As Type In {GetType(ArrayList), GetType(BwI.Data), GetType(BwI.Extension), GetType(Bitmap)}
+                If typeName = allowed.FullName Then Return allowed
+            Next
+            Throw New Runtime.Serialization.SerializationException(typeName & " is not part of a project")
+        End Function
+    End Class
 End Class

@@ -66,6 +66,25 @@ Public Class GalleryTests
         Assert.Equal(BwI.Extension.bwi, CType(thumbs(0), BwImage).Bwi.Output)
         Assert.Equal(BwI.Extension.bmp, opened.Output)
         Assert.Equal(icon.Bwi.BitMap.GetPixel(7, 5), opened.BitMap.GetPixel(7, 5))
+
+        ' A file holding another type builds nothing, and the open project stays.
+        Dim other As String = Folder & "/other.bwp"
+        Using file As New FileStream(other, FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(file, New ArrayList From {New Foreign})
+        End Using
+        Answer("OK", Sub() Assert.False(form.Project.LoadFromFile(other)))
+        Assert.False(Foreign.Built)
+        Assert.Equal(2, thumbs.Count)
         form.Project.Clear()
     End Sub
+
+    <Serializable>
+    Public Class Foreign
+        Public Shared Built As Boolean
+
+        <Runtime.Serialization.OnDeserialized>
+        Private Sub Deserialized(context As Runtime.Serialization.StreamingContext)
+            Built = True
+        End Sub
+    End Class
 End Class
