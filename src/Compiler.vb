@@ -162,8 +162,10 @@ Public Class Compiler
         Catch ex As Exception
             BackgroundWorker1.CancelAsync()
             MsgBox(ex.Message)
-            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-            Me.Close()
+            Me.Invoke(Sub() 'this runs on the worker's thread, and the dialog belongs to the UI thread
+                          Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+                          Me.Close()
+                      End Sub)
         End Try
     End Sub
 
@@ -475,7 +477,8 @@ Public Class Compiler
 
                     If Pixel2 = Pixel1 Then
                         GorupSize = 0
-                        Do While NextPixels < PicturePixels
+                        Pixel2p = Pixel1 'a pair at the very end has no further pixel to read
+                        Do While NextPixels < PicturePixels And GorupSize < &HFFFF
 
                             'read pixel
                             NextPixels += 1
@@ -548,6 +551,7 @@ Public Class Compiler
                 MsgBox(ex.Message)
             End Try
         End If
+        sBmp.Dispose() 'frees the file
 
         'Footer
         ReDim Preserve buff(BufferPos + 3 - 1)
@@ -633,8 +637,10 @@ Public Class Compiler
             Catch ex As Exception
                 BackgroundWorker1.CancelAsync()
                 MsgBox(ex.Message)
-                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-                Me.Close()
+                Me.Invoke(Sub() 'this runs on the worker's thread, and the dialog belongs to the UI thread
+                              Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+                              Me.Close()
+                          End Sub)
 
             End Try
         Else
@@ -674,8 +680,9 @@ Public Class Compiler
                         GorupSize = 0
                         Pixel2p = Pixel1 'a pair at the very end has no further pixel to read
                         ' X wraps to the next row at WidthMax, so pixels are read row by row and
-                        ' runs can cross row boundaries.
-                        Do While NextPixels < PicturePixels
+                        ' runs can cross row boundaries. A run stops at 65535 repeats, the most that
+                        ' the count holds, and the next equal pixel starts a new run.
+                        Do While NextPixels < PicturePixels And GorupSize < &HFFFF
 
                             'read pixel
                             NextPixels += 1
@@ -758,8 +765,10 @@ Public Class Compiler
             Catch ex As Exception
                 BackgroundWorker1.CancelAsync()
                 MsgBox(ex.Message)
-                Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
-                Me.Close()
+                Me.Invoke(Sub() 'this runs on the worker's thread, and the dialog belongs to the UI thread
+                              Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+                              Me.Close()
+                          End Sub)
 
             End Try
         End If

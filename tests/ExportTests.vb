@@ -80,6 +80,8 @@ Public Class ExportTests
         ' A A A A B, then 592 C, D, E E (E transparent): counts after the second of two equal pixels.
         Assert.Equal("42 57 49 00 1E 00 14 F8 00 F8 00 02 07 E0 00 1F 00 1F FF 02 4E 00 01 00 00 00 00 00 45 4F 46",
                      BwiOf(4, Color.Red, 1, Color.Lime, 592, Color.Blue, 1, Color.Black, 2, Color.Transparent))
+        ' A run stops at 65535 repeats, and the next equal pixel starts a new one.
+        Assert.Equal("42 57 49 0C E4 00 14 F8 00 F8 00 FF FF FF F8 00 FF 01 CE 45 4F 46", BwiOf(66000, Color.Red))
     End Sub
 
     <Fact>
