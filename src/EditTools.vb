@@ -192,7 +192,7 @@ Public Class EditTools
                     Case DisplayMode.Resize
                         If e.X > gBitmap.BitMap.Width + gBorderMargin Then
                             gMaskBounds.Width = gBitmap.BitMap.Width
-                        ElseIf e.X < gBorderMargin Then
+                        ElseIf e.X <= gBorderMargin Then
                             gMaskBounds.Width = gBitmap.BitMap.Width
                         Else
                             gMaskBounds.Width = e.X - gBorderMargin
@@ -235,10 +235,10 @@ Public Class EditTools
                 Case DisplayMode.Resize
                     If e.X > gBitmap.BitMap.Width + gBorderMargin Then
                         gMaskBounds.Width = gBitmap.BitMap.Width
-                    ElseIf e.X < gBorderMargin Then
-                        ' Here a pointer left of the image gives width 0. In MouseDown the same
-                        ' position gives the full width.
-                        gMaskBounds.Width = 0
+                    ElseIf e.X <= gBorderMargin Then
+                        ' A pointer at or left of the image's left edge gives the full width, as in
+                        ' MouseDown, never a width of 0.
+                        gMaskBounds.Width = gBitmap.BitMap.Width
                     Else
                         gMaskBounds.Width = e.X - gBorderMargin
                     End If
@@ -342,6 +342,7 @@ Public Class EditTools
                 Dim g As Graphics = Graphics.FromImage(CType(lanczos, Image))
                 g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                 g.DrawImage(CType(gBitmap.BitMap, Image), 0, 0, gMaskBounds.Width, gMaskBounds.Height)
+                g.Dispose()
                 isEdited = True
                 gBitmap.BitMap = lanczos
         End Select
@@ -358,6 +359,7 @@ Public Class EditTools
             isEdited = True
         End If
         _higlight.Close()
+        _higlight.Dispose()
         Me.Refresh()
     End Sub
     Private Sub btCancelMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancelMode.Click

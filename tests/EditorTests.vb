@@ -45,6 +45,12 @@ Public Class EditorTests
         editor.btAccept.PerformClick()
         Assert.Equal(New Size(20, 15), editor.GetBwi.BitMap.Size)
         Assert.True(editor.IsChanged)
+
+        ' Left of the image the mask keeps the full width, as where a drag starts.
+        editor.btResize.PerformClick()
+        Drag(editor, 10, 5, -10, 5)
+        editor.btAccept.PerformClick()
+        Assert.Equal(New Size(20, 15), editor.GetBwi.BitMap.Size)
     End Sub
 
     <Fact>
