@@ -36,6 +36,7 @@ Public Class AlphaTools
     Private Sub AlphaCorrection_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles AlphaCorrection.ValueChanged
         cc24 = GetColor()
         Me.PictureBox2.BackColor = cc24
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose() 'the previous preview
         PictureBox1.Image = RGB24C(cc24, AlphaCorrection.Value And &HFF)
         PictureBox1.Refresh()
     End Sub
@@ -148,6 +149,7 @@ Public Class AlphaTools
     Private Sub lblBlueValue_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lblBlueValue.TextChanged
         cc24 = GetColor()
         Me.PictureBox2.BackColor = cc24
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose() 'the previous preview
         PictureBox1.Image = RGB24C(cc24, AlphaCorrection.Value And &HFF)
         PictureBox1.Refresh()
     End Sub
@@ -155,6 +157,7 @@ Public Class AlphaTools
     Private Sub lblGreenValue_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lblGreenValue.TextChanged
         cc24 = GetColor()
         Me.PictureBox2.BackColor = cc24
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose() 'the previous preview
         PictureBox1.Image = RGB24C(cc24, AlphaCorrection.Value And &HFF)
         PictureBox1.Refresh()
     End Sub
@@ -162,6 +165,7 @@ Public Class AlphaTools
     Private Sub lblRedValue_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lblRedValue.TextChanged
         cc24 = GetColor()
         Me.PictureBox2.BackColor = cc24
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose() 'the previous preview
         PictureBox1.Image = RGB24C(cc24, AlphaCorrection.Value And &HFF)
         PictureBox1.Refresh()
     End Sub

@@ -27,8 +27,10 @@ Public Class BwImage
         ' The same source is scaled twice. One copy fits this control as the thumbnail, and one
         ' fits the display resolution and is stored in the BwI.
         Me.BackgroundImage = GetThumbnailBitmap(tempBitMap, Me.Width, Me.Height)
-        Dim NewBitMap As New Bitmap(GetThumbnailBitmap(tempBitMap, TFT_Width, TFT_Height))
+        Dim NewBitMap As Bitmap = GetThumbnailBitmap(tempBitMap, TFT_Width, TFT_Height)
+        tempBitMap.Dispose() 'frees the source file
         mBwi = New BwI(NewBitMap, Me.Name, BwI.Extension.bwi, FullPath, filename)
+        NewBitMap.Dispose() 'the BwI keeps its own copy
     End Sub
 
     ''' <summary>
@@ -45,9 +47,12 @@ Public Class BwImage
         ' Reads the source file again, which must still exist. The name, output type and source
         ' details carry over. Holders of the old BwI keep the old bitmap.
         Dim tempBitMap As Bitmap = New Bitmap(mBwi.StructureData.sSourcePath)
+        Me.BackgroundImage.Dispose()
         Me.BackgroundImage = GetThumbnailBitmap(tempBitMap, Me.Width, Me.Height)
-        Dim NewBitMap As New Bitmap(GetThumbnailBitmap(tempBitMap, TFT_Width, TFT_Height))
+        Dim NewBitMap As Bitmap = GetThumbnailBitmap(tempBitMap, TFT_Width, TFT_Height)
+        tempBitMap.Dispose()
         Dim mNew As New BwI(NewBitMap, mBwi.Name, mBwi.Output, mBwi.SourcePath, mBwi.SourceName)
+        NewBitMap.Dispose()
         mBwi = mNew
     End Sub
 
