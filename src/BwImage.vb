@@ -20,9 +20,9 @@ Public Class BwImage
     Public Sub New(ByVal FullPath As String, ByVal TFT_Width As Integer, ByVal TFT_Height As Integer)
         InitializeComponent()
         Dim filename As String = SplitNameFromPath(FullPath)
-        ' Drops the last four characters, which assumes a dot plus a three-letter extension. For
-        ' example, "logo.png" gives "logo". A name shorter than four characters throws.
-        Me.Name = filename.Substring(0, filename.Length - 4)
+        ' Drops the extension, whatever its length. For example, "logo.png" gives "logo" and
+        ' "photo.tiff" gives "photo".
+        Me.Name = IO.Path.GetFileNameWithoutExtension(filename)
         Dim tempBitMap As Bitmap = New Bitmap(FullPath)
         ' The same source is scaled twice. One copy fits this control as the thumbnail, and one
         ' fits the display resolution and is stored in the BwI.

@@ -6,8 +6,9 @@ Public Class GalleryTests
         Assert.Equal("wide", wide.Name)
         Assert.Equal("wide.png", wide.GetOriginalName)
         ' A smaller image is never enlarged.
-        Dim small As New BwImage(ImageFile("small.png", New Bitmap(40, 30)), 320, 240)
+        Dim small As New BwImage(ImageFile("small.tiff", New Bitmap(40, 30)), 320, 240)
         Assert.Equal(New Size(40, 30), small.Bwi.BitMap.Size)
+        Assert.Equal("small", small.Name)
     End Sub
 
     <Fact>
