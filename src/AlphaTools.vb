@@ -124,12 +124,10 @@ Public Class AlphaTools
         ' The arithmetic shift sign-extends when alpha is 128 or more, so the mask keeps only the
         ' alpha byte.
         Dim PxAlpha As Byte = ImagePx >> 24 And &HFF
-        Dim img_alpha As Byte() = New Byte(3) {}
-        Dim corr_alpha As Byte() = New Byte(3) {}
         ' On a little-endian machine the bytes come out as B, G, R, A, so index 2 is red and index
         ' 0 is blue.
-        img_alpha = BitConverter.GetBytes(ImagePx)
-        corr_alpha = BitConverter.GetBytes(CorrPx)
+        Dim img_alpha As Byte() = BitConverter.GetBytes(ImagePx)
+        Dim corr_alpha As Byte() = BitConverter.GetBytes(CorrPx)
 
         ' CUShort keeps 255*255 from overflowing Byte arithmetic. Each channel sum peaks at
         ' 255*255/256, which is about 254, so it never passes 255.

@@ -120,7 +120,6 @@ Public Class BwI
         Dim mColor, NewColor As Color
         Dim x, y As UInt16
 
-        returnmap = New Bitmap(mData.sBitMap.Width, mData.sBitMap.Height)
         For y = 0 To mData.sBitMap.Height - 1
             For x = 0 To mData.sBitMap.Width - 1
                 mColor = mData.sBitMap.GetPixel(x, y)

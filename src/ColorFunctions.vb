@@ -30,20 +30,19 @@ Friend NotInheritable Class ColorFunctions
     ''' is red. Black gives 0 here, with no reserved zero.
     ''' </summary>
     Public Shared Function Argb32ToRgb16(ByVal argb As Int32) As UInt16
-        Dim array As [Byte]() = New [Byte](3) {}
-        array = BitConverter.GetBytes(argb)
+        Dim array As Byte() = BitConverter.GetBytes(argb)
         Dim part_result As UInt16 = 0
         Dim RGBresult As UInt16 = 0
 
-        part_result = CType(array(2) >> 3, UInt16)
+        part_result = array(2) >> 3
         part_result <<= 11
         RGBresult += part_result
 
-        part_result = CType(array(1) >> 2, UInt16)
+        part_result = array(1) >> 2
         part_result <<= 5
         RGBresult += part_result
 
-        part_result = CType(array(0) >> 3, UInt16)
+        part_result = array(0) >> 3
         RGBresult += part_result
 
         Return RGBresult
@@ -58,11 +57,11 @@ Friend NotInheritable Class ColorFunctions
         Dim partresult As UInt16
         Dim returnResult As Int32 = 255
 
-        partresult = (CType(rgb16 >> 11, UInt16)) And 31
+        partresult = (rgb16 >> 11) And 31
         partresult = CType(partresult * 255 / 31, UInt16)
         returnResult = (returnResult << 8) + (partresult And 255)
 
-        partresult = (CType(rgb16 >> 5, UInt16)) And 63
+        partresult = (rgb16 >> 5) And 63
         partresult = CType(partresult * 255 / 63, UInt16)
         returnResult = (returnResult << 8) + (partresult And 255)
 
@@ -99,11 +98,11 @@ Friend NotInheritable Class ColorFunctions
         Dim partresult As UInt16
         Dim returnResult As Int32 = 255
 
-        partresult = (CType(rgb16 >> 11, UInt16)) And 31
+        partresult = (rgb16 >> 11) And 31
         partresult = CType(partresult * 255 / 31, UInt16)
         returnResult = (returnResult << 8) + (partresult And 255)
 
-        partresult = (CType(rgb16 >> 5, UInt16)) And 63
+        partresult = (rgb16 >> 5) And 63
         partresult = CType(partresult * 255 / 63, UInt16)
         returnResult = (returnResult << 8) + (partresult And 255)
 

@@ -173,7 +173,6 @@ Public Class Compiler
         Dim buff As Byte()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New Byte() {}
         buff = GetRleBytesFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("//Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)
@@ -219,7 +218,6 @@ Public Class Compiler
         Dim buff As UInt16()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New UInt16() {}
         buff = GetUShortFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("//Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)
@@ -259,7 +257,6 @@ Public Class Compiler
         Dim buff As Byte()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New Byte() {}
         buff = GetRleBytesFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("'Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)
@@ -293,7 +290,6 @@ Public Class Compiler
         Dim buff As UInt16()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New UInt16() {}
         buff = GetUShortFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("'Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)
@@ -327,7 +323,6 @@ Public Class Compiler
         Dim buff As Byte()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New Byte() {}
         buff = GetRleBytesFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("//Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)
@@ -360,7 +355,6 @@ Public Class Compiler
         Dim buff As UInt16()
         Dim i As UInt32
         Dim counter As Integer
-        buff = New UInt16() {}
         buff = GetUShortFromBitmap(image.BitMap)
 
         cReportResourceFile.Append("//Width " + image.BitMap.Width.ToString + "px; Height " + image.BitMap.Height.ToString + "px" + vbCrLf)

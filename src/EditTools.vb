@@ -339,9 +339,9 @@ Public Class EditTools
                 ' The target gets exactly the mask size, and DrawImage stretches the whole source
                 ' into it.
                 Dim lanczos As Bitmap = New Bitmap(gMaskBounds.Width, gMaskBounds.Height)
-                Dim g As Graphics = Graphics.FromImage(CType(lanczos, Image))
+                Dim g As Graphics = Graphics.FromImage(lanczos)
                 g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
-                g.DrawImage(CType(gBitmap.BitMap, Image), 0, 0, gMaskBounds.Width, gMaskBounds.Height)
+                g.DrawImage(gBitmap.BitMap, 0, 0, gMaskBounds.Width, gMaskBounds.Height)
                 g.Dispose()
                 isEdited = True
                 gBitmap.BitMap = lanczos
