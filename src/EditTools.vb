@@ -272,10 +272,10 @@ Public Class EditTools
     Private Sub BwEditTable_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         gBorderBounds.X = gBorderMargin
         gBorderBounds.Y = gBorderMargin
-        ' Subtracting 100 removes gBorderMargin on both sides. A 400 px wide control gives a 300
-        ' px border that starts at x=50.
-        gBorderBounds.Width = Me.Width - 100
-        gBorderBounds.Height = Me.Height - 100
+        ' This removes gBorderMargin on both sides. A 400 px wide control gives a 300 px border
+        ' that starts at x=50.
+        gBorderBounds.Width = Me.Width - 2 * gBorderMargin
+        gBorderBounds.Height = Me.Height - 2 * gBorderMargin
         Me.Refresh()
     End Sub
 
