@@ -95,7 +95,7 @@ Public Class BwI
     ''' <summary>
     ''' Pixel count, for example 320 x 240 gives 76800. Returns 0 when there is no bitmap.
     ''' </summary>
-    Public ReadOnly Property Lenght As UInt32
+    Public ReadOnly Property Length As UInt32
         Get
             If mData.sBitMap IsNot Nothing Then
                 Return mData.sBitMap.Width * mData.sBitMap.Height

@@ -6,7 +6,7 @@ Public Class Compiler
     Public cReportResourceFile As StringBuilder
     Public cReportHeaderFile As StringBuilder
 
-    Private TotalLenght As UInt32 = 0
+    Private TotalLength As UInt32 = 0
     Private BwIList As ArrayList
     Private Progress As UInt32 = 0
 
@@ -42,14 +42,14 @@ Public Class Compiler
         ' Every control in the panel is cast to BwImage, so any other control type there raises
         ' InvalidCastException.
         For Each tmp In MainForm.Project.FlowLayoutPanel1.Controls
-            TotalLenght += tmp.Bwi.Lenght
+            TotalLength += tmp.Bwi.Length
             BwIList.Add(tmp.Bwi)
         Next
 
         ' When there is nothing to process, the bar is left as set up by the designer, and Shown
         ' closes the dialog with Cancel.
-        If TotalLenght > 0 Then
-            ProgressBar1.Maximum = TotalLenght + 1
+        If TotalLength > 0 Then
+            ProgressBar1.Maximum = TotalLength + 1
             ProgressBar1.Minimum = 0
             ProgressBar1.Value = 0
             Label1.Text = "Please wait ..."
@@ -62,7 +62,7 @@ Public Class Compiler
     ''' started.
     ''' </summary>
     Private Sub Compiler_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
-        If TotalLenght > 0 Then
+        If TotalLength > 0 Then
             ' Refresh paints the dialog before the worker starts.
             Me.Refresh()
             BackgroundWorker1.RunWorkerAsync()
@@ -394,7 +394,7 @@ Public Class Compiler
         Dim Pixel2p As UInt16
         Dim WidthMax, HeightMax As UInt16
         Dim BufferPos As UInt32
-        Dim GorupSize As UInt16
+        Dim GroupSize As UInt16
         Dim X, Y As UInt16
 
         HeightMax = CUShort(sBmp.Height)
@@ -470,9 +470,9 @@ Public Class Compiler
                 Do While (True)
 
                     If Pixel2 = Pixel1 Then
-                        GorupSize = 0
+                        GroupSize = 0
                         Pixel2p = Pixel1 'a pair at the very end has no further pixel to read
-                        Do While NextPixels < PicturePixels And GorupSize < &HFFFF
+                        Do While NextPixels < PicturePixels And GroupSize < &HFFFF
 
                             'read pixel
                             NextPixels += 1
@@ -486,7 +486,7 @@ Public Class Compiler
                             Pixel2p = ColorFunctions.ARGBTo565ColorV3(sBmp.GetPixel(X, Y).ToArgb)
 
                             If Pixel2p = Pixel1 Then
-                                GorupSize += 1
+                                GroupSize += 1
                             Else
                                 Exit Do
                             End If
@@ -494,16 +494,16 @@ Public Class Compiler
 
                         Loop
 
-                        If GorupSize < &HFF Then
+                        If GroupSize < &HFF Then
                             ReDim Preserve buff(BufferPos + 1 - 1)
                             BufferPos += 1
-                            buff(BufferPos - 1) = CByte(GorupSize And &HFF)
+                            buff(BufferPos - 1) = CByte(GroupSize And &HFF)
                         Else
                             ReDim Preserve buff(BufferPos + 3 - 1)
                             BufferPos += 3
                             buff(BufferPos - 3) = &HFF
-                            buff(BufferPos - 2) = CByte((GorupSize >> 8) And &HFF)
-                            buff(BufferPos - 1) = CByte(GorupSize And &HFF)
+                            buff(BufferPos - 2) = CByte((GroupSize >> 8) And &HFF)
+                            buff(BufferPos - 1) = CByte(GroupSize And &HFF)
                         End If
 
                         If Pixel2p <> Pixel1 Then
@@ -569,7 +569,7 @@ Public Class Compiler
         Dim Pixel2p As UInt16
         Dim WidthMax, HeightMax As UInt16
         Dim BufferPos As UInt32
-        Dim GorupSize As UInt16
+        Dim GroupSize As UInt16
         Dim X, Y As UInt16
 
 
@@ -671,12 +671,12 @@ Public Class Compiler
                     ' count that follows holds only the further repeats. Example: pixels A A A A B
                     ' give A, A, 02, B.
                     If Pixel2 = Pixel1 Then
-                        GorupSize = 0
+                        GroupSize = 0
                         Pixel2p = Pixel1 'a pair at the very end has no further pixel to read
                         ' X wraps to the next row at WidthMax, so pixels are read row by row and
                         ' runs can cross row boundaries. A run stops at 65535 repeats, the most that
                         ' the count holds, and the next equal pixel starts a new run.
-                        Do While NextPixels < PicturePixels And GorupSize < &HFFFF
+                        Do While NextPixels < PicturePixels And GroupSize < &HFFFF
 
                             'read pixel
                             NextPixels += 1
@@ -692,7 +692,7 @@ Public Class Compiler
                             Progress += 1
 
                             If Pixel2p = Pixel1 Then
-                                GorupSize += 1
+                                GroupSize += 1
                             Else
                                 Exit Do
                             End If
@@ -703,16 +703,16 @@ Public Class Compiler
                         ' Counts 0 to 254 take one byte. 255 or more is written as an 0xFF escape
                         ' followed by the count as 16 bits, high byte first, so a decoder must
                         ' treat 0xFF as a prefix and never as a count.
-                        If GorupSize < &HFF Then
+                        If GroupSize < &HFF Then
                             ReDim Preserve buff(BufferPos + 1 - 1)
                             BufferPos += 1
-                            buff(BufferPos - 1) = CByte(GorupSize And &HFF)
+                            buff(BufferPos - 1) = CByte(GroupSize And &HFF)
                         Else
                             ReDim Preserve buff(BufferPos + 3 - 1)
                             BufferPos += 3
                             buff(BufferPos - 3) = &HFF
-                            buff(BufferPos - 2) = CByte((GorupSize >> 8) And &HFF)
-                            buff(BufferPos - 1) = CByte(GorupSize And &HFF)
+                            buff(BufferPos - 2) = CByte((GroupSize >> 8) And &HFF)
+                            buff(BufferPos - 1) = CByte(GroupSize And &HFF)
                         End If
 
                         ' When the run stops at a different pixel, that pixel is written here and
