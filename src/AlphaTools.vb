@@ -60,7 +60,7 @@ Public Class AlphaTools
         Return Color.FromArgb(RedValue.Value And &HFF, GreenValue.Value And &HFF, BlueValue.Value And &HFF)
     End Function
 
-    Private Sub BwpCorrection_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub AlphaTools_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         PictureBox1.Width = _Bwp.Width
         PictureBox1.Height = _Bwp.Height
         PictureBox1.Image = RGB24C(Color.Black, 0)
@@ -126,14 +126,14 @@ Public Class AlphaTools
         Dim PxAlpha As Byte = ImagePx >> 24 And &HFF
         ' On a little-endian machine the bytes come out as B, G, R, A, so index 2 is red and index
         ' 0 is blue.
-        Dim img_alpha As Byte() = BitConverter.GetBytes(ImagePx)
-        Dim corr_alpha As Byte() = BitConverter.GetBytes(CorrPx)
+        Dim img_bytes As Byte() = BitConverter.GetBytes(ImagePx)
+        Dim corr_bytes As Byte() = BitConverter.GetBytes(CorrPx)
 
         ' CUShort keeps 255*255 from overflowing Byte arithmetic. Each channel sum peaks at
         ' 255*255/256, which is about 254, so it never passes 255.
-        Dim r As UShort = (CUShort(img_alpha(2)) * PxAlpha) / 256 + (corr_alpha(2) * (255 - PxAlpha)) / 256
-        Dim g As UShort = (CUShort(img_alpha(1)) * PxAlpha) / 256 + (corr_alpha(1) * (255 - PxAlpha)) / 256
-        Dim b As UShort = (CUShort(img_alpha(0)) * PxAlpha) / 256 + (corr_alpha(0) * (255 - PxAlpha)) / 256
+        Dim r As UShort = (CUShort(img_bytes(2)) * PxAlpha) / 256 + (corr_bytes(2) * (255 - PxAlpha)) / 256
+        Dim g As UShort = (CUShort(img_bytes(1)) * PxAlpha) / 256 + (corr_bytes(1) * (255 - PxAlpha)) / 256
+        Dim b As UShort = (CUShort(img_bytes(0)) * PxAlpha) / 256 + (corr_bytes(0) * (255 - PxAlpha)) / 256
         Transparency = (Transparency << 8) + (r And &HFF)
         Transparency = (Transparency << 8) + (g And &HFF)
         Transparency = (Transparency << 8) + (b And &HFF)

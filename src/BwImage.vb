@@ -84,28 +84,28 @@ Public Class BwImage
     Private Function GetThumbnailBitmap(ByVal SourceBitmap As Bitmap, ByVal Width As Integer, ByVal Height As Integer) As Bitmap
         Dim ScaleW As Double = Width / SourceBitmap.Width
         Dim ScaleH As Double = Height / SourceBitmap.Height
-        Dim ScaleLym As Double
+        Dim ScaleFit As Double
         Dim newHeight, newWidth As Integer
         Dim returnmap As Bitmap
-        Dim DrawObjet As Graphics
+        Dim DrawObject As Graphics
         If SourceBitmap.Width > Width Or SourceBitmap.Height > Height Then
             If ScaleW < ScaleH Then
-                ScaleLym = ScaleW
+                ScaleFit = ScaleW
             Else
-                ScaleLym = ScaleH
+                ScaleFit = ScaleH
             End If
         Else
-            ScaleLym = 1
+            ScaleFit = 1
         End If
-        newWidth = SourceBitmap.Width * ScaleLym
+        newWidth = SourceBitmap.Width * ScaleFit
         ' A very thin image can round to 0, for example 1000x1 into 100x100, and then creating the
         ' bitmap throws.
-        newHeight = SourceBitmap.Height * ScaleLym
+        newHeight = SourceBitmap.Height * ScaleFit
         returnmap = New Bitmap(newWidth, newHeight)
-        DrawObjet = Graphics.FromImage(returnmap)
-        DrawObjet.InterpolationMode = InterpolationMode.HighQualityBicubic
-        DrawObjet.DrawImage(SourceBitmap, 0, 0, newWidth, newHeight)
-        DrawObjet.Dispose()
+        DrawObject = Graphics.FromImage(returnmap)
+        DrawObject.InterpolationMode = InterpolationMode.HighQualityBicubic
+        DrawObject.DrawImage(SourceBitmap, 0, 0, newWidth, newHeight)
+        DrawObject.Dispose()
 
         Return returnmap
 

@@ -138,13 +138,13 @@ Public Class EditTools
         _editingPen.DashStyle = Drawing2D.DashStyle.Dash
         Return _editingPen
     End Function
-    Private Function EditBrash() As Brush
-        Dim _editBrash As SolidBrush = New SolidBrush(Color.FromArgb(255, Color.Red))
-        Return _editBrash
+    Private Function EditBrush() As Brush
+        Dim _editBrush As SolidBrush = New SolidBrush(Color.FromArgb(255, Color.Red))
+        Return _editBrush
     End Function
     Private Function TextBrush() As Brush
-        Dim _textBrash As SolidBrush = New SolidBrush(Color.FromArgb(255, Color.Black))
-        Return _textBrash
+        Dim _textBrush As SolidBrush = New SolidBrush(Color.FromArgb(255, Color.Black))
+        Return _textBrush
     End Function
     Private Function Pointer(ByVal X As Integer, ByVal Y As Integer) As Rectangle
         ' This is a 6×6 square centred on the given point.
@@ -287,7 +287,7 @@ Public Class EditTools
             If gRgbView Then shown.Dispose()
 
             If gMask Then 'the pixels that the export leaves transparent, in one solid colour
-                Dim _maskBrush As Brush = EditBrash()
+                Dim _maskBrush As Brush = EditBrush()
                 For y As Integer = 0 To gBitmap.BitMap.Height - 1
                     For x As Integer = 0 To gBitmap.BitMap.Width - 1
                         If gBitmap.BitMap.GetPixel(x, y).ToArgb = 0 Then e.Graphics.FillRectangle(_maskBrush, x + gBorderMargin, y + gBorderMargin, 1, 1)
@@ -330,21 +330,21 @@ Public Class EditTools
                 Dim copy As Bitmap
                 ' The mask is in control coordinates. Subtracting the margin turns it into bitmap
                 ' coordinates, so a mask at (70,60) crops from pixel (20,10).
-                Dim crscreen As Rectangle = New Rectangle(gMaskBounds.X - gBorderMargin, gMaskBounds.Y - gBorderMargin, gMaskBounds.Width, gMaskBounds.Height)
-                copy = gBitmap.BitMap.Clone(crscreen, gBitmap.BitMap.PixelFormat) 'using x,y we offset sourcee bmp and new target bitmap
+                Dim cropBounds As Rectangle = New Rectangle(gMaskBounds.X - gBorderMargin, gMaskBounds.Y - gBorderMargin, gMaskBounds.Width, gMaskBounds.Height)
+                copy = gBitmap.BitMap.Clone(cropBounds, gBitmap.BitMap.PixelFormat) 'using x,y we offset sourcee bmp and new target bitmap
                 isEdited = True
                 gBitmap.BitMap = copy
 
             Case DisplayMode.Resize
                 ' The target gets exactly the mask size, and DrawImage stretches the whole source
                 ' into it.
-                Dim lanczos As Bitmap = New Bitmap(gMaskBounds.Width, gMaskBounds.Height)
-                Dim g As Graphics = Graphics.FromImage(lanczos)
+                Dim resized As Bitmap = New Bitmap(gMaskBounds.Width, gMaskBounds.Height)
+                Dim g As Graphics = Graphics.FromImage(resized)
                 g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                 g.DrawImage(gBitmap.BitMap, 0, 0, gMaskBounds.Width, gMaskBounds.Height)
                 g.Dispose()
                 isEdited = True
-                gBitmap.BitMap = lanczos
+                gBitmap.BitMap = resized
         End Select
         ' The mode returns to None for both tools, so a new edit must be chosen from
         ' ContextMenuStrip1.
@@ -352,14 +352,14 @@ Public Class EditTools
         Me.Refresh()
     End Sub
     Private Sub btAlpha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAlpha.Click
-        Dim _higlight As AlphaTools = New AlphaTools(gBitmap.BitMap)
+        Dim _alphaDialog As AlphaTools = New AlphaTools(gBitmap.BitMap)
         ' The image is replaced and marked as edited only when the dialog returns OK.
-        If _higlight.ShowDialog = Windows.Forms.DialogResult.OK Then
-            gBitmap.BitMap = _higlight.EditedBitmap
+        If _alphaDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+            gBitmap.BitMap = _alphaDialog.EditedBitmap
             isEdited = True
         End If
-        _higlight.Close()
-        _higlight.Dispose()
+        _alphaDialog.Close()
+        _alphaDialog.Dispose()
         Me.Refresh()
     End Sub
     Private Sub btCancelMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCancelMode.Click
