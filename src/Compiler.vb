@@ -786,8 +786,8 @@ Public Class Compiler
         Dim i As UInt32
 
         ReDim Preserve buff(sBmp.Width * sBmp.Height + 2 - 1)
-        buff(&H0) = (sBmp.Width And &HFFFF)
-        buff(&H1) = (sBmp.Height And &HFFFF)
+        buff(0) = (sBmp.Width And &HFFFF)
+        buff(1) = (sBmp.Height And &HFFFF)
 
         ' i starts at 1 and is incremented before each write, so the first pixel lands at index 2.
         i = 1
